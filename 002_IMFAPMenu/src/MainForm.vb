@@ -197,6 +197,8 @@ Public Class MainForm
         MsgResult = MsgBox(ErrorMessage, Buttons, IMFAPname)
         ' A negative ExitCode only shows the message and keeps the program running.
         If ExitCode >= 0 Then
+            ' Closing after an error sends IMFAP no command.
+            CloseImfapCheckBox.CheckState = CheckState.Unchecked
             Environment.ExitCode = ExitCode
             Application.Exit()
         End If
