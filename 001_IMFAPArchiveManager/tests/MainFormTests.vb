@@ -96,6 +96,19 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub StartShowsTheSplashOnlyWhenShowSplashIsChecked()
+        Ui.Run(Sub()
+                   Dim Start As New My.MyApplication
+                   Dim CreateSplash As MethodInfo = Start.GetType.GetMethod("OnCreateSplashScreen", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   CreateSplash.Invoke(Start, Nothing)
+                   Assert.Null(Start.SplashScreen)
+                   My.MySettings.Default.ShowSplash = CheckState.Checked
+                   CreateSplash.Invoke(Start, Nothing)
+                   Assert.IsType(Of SplashScreen1)(Start.SplashScreen)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StartWithAMissingArchiveFolderShowsTheErrorAndCloses()
         Directory.Delete(Path.Combine(Home, "Archive-Deleted"))
         Ui.Run(Sub()
