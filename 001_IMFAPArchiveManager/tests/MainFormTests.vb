@@ -67,9 +67,9 @@ Public Class MainFormTests
     End Function
 
     ''' <summary>
-    ''' Raises a control's event as a mouse would, through its protected On... method.
+    ''' Raises a control's event as a mouse (or the system) would, through its protected On... method.
     ''' </summary>
-    Private Shared Sub Raise(ByVal Target As Control, ByVal Method As String, ByVal e As EventArgs)
+    Private Shared Sub Raise(ByVal Target As Object, ByVal Method As String, ByVal e As EventArgs)
         Target.GetType.GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {e})
     End Sub
 
@@ -278,18 +278,23 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
-    Public Sub NewMailAppearsAtTheNextFolderScan()
+    Public Sub NewMailAppearsThroughTheWatcherAndTheFolderScan()
         Mail("Archive-Limbo", "A.EML", "X-Sender: a@bad.example")
         Ui.Run(Sub()
                    Dim Manager As MainForm = Open()
+                   ' Mono's watcher cannot follow the form's "\" path, so the test raises its event.
+                   Mail("Archive-Limbo", "B.EML", "X-Sender: b@bad.example")
+                   Raise(Manager.FileSystemWatcher1, "OnCreated", New FileSystemEventArgs(WatcherChangeTypes.Created, Path.Combine(Home, "Archive-Limbo"), "B.EML"))
+                   Ui.WaitFor(Function() Manager.DataGridView1.Rows.Count = 2)
+                   Assert.Equal("Total Messages: 2", Manager.TS1Total.Text)
                    ' The scan runs every five minutes; the test does not wait that long.
                    Dim Scan As Timers.Timer = CType(GetType(MainForm).GetField("aTimer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Manager), Timers.Timer)
                    Scan.Interval = 100
-                   Mail("Archive-Limbo", "B.EML", "X-Sender: b@bad.example")
-                   Ui.WaitFor(Function() Manager.DataGridView1.Rows.Count = 2)
+                   Mail("Archive-Limbo", "C.EML", "X-Sender: c@bad.example")
+                   Ui.WaitFor(Function() Manager.DataGridView1.Rows.Count = 3)
                    Scan.Enabled = False
-                   Assert.Equal({"a@bad.example||", "b@bad.example||"}, Rows(Manager).OrderBy(Function(r) r))
-                   Assert.Equal("Total Messages: 2", Manager.TS1Total.Text)
+                   Assert.Equal({"a@bad.example||", "b@bad.example||", "c@bad.example||"}, Rows(Manager).OrderBy(Function(r) r))
+                   Assert.Equal("Total Messages: 3", Manager.TS1Total.Text)
                    Manager.Close()
                End Sub)
     End Sub
