@@ -49,7 +49,8 @@ Public Class MainFormTests
     End Function
 
     ''' <summary>
-    ''' The grid's rows as "X-Sender|From|SCL", in the grid's order.
+    ''' The grid's rows as "X-Sender|From|SCL", in the grid's order. The grid keeps two characters
+    ''' of the SCL, so a one-digit SCL comes with the line's CR, which Trim drops.
     ''' </summary>
     Private Shared Function Rows(ByVal Manager As MainForm) As String()
         With Manager.DataGridView1
