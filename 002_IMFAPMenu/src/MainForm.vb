@@ -125,6 +125,8 @@ Public Class MainForm
                         ' one.
                         If Entry = "uceadir" Then
                             UceaFolder = FormatDir(EntryValue, "UceArchive", False)
+                            ' FormatDir has already shown the error for a missing folder.
+                            If Not Directory.Exists(UceaFolder) Then Return
                         End If
                     End If
                 End If
