@@ -92,9 +92,9 @@ Public Class MainForm
             MsgBox("Can't read install folder for IMFAP!", _
              MsgBoxStyle.OkOnly Or _
              MsgBoxStyle.Critical)
-            ' Application.Exit returns to this method, so the remaining steps of Load still run
-            ' before the form closes.
+            ' Application.Exit returns to this method, so Load stops here before the form closes.
             Application.Exit()
+            Exit Sub
         End If
         ' Check that it exists.
         If Not Directory.Exists(ImfapHome) Then
@@ -102,6 +102,7 @@ Public Class MainForm
              MsgBoxStyle.OkOnly Or _
              MsgBoxStyle.Critical)
             Application.Exit()
+            Exit Sub
         End If
         ' If needed, terminate IMFAP Home with a backslash.
         If Strings.Right(ImfapHome, 1) <> BackSlashChar Then _
@@ -113,6 +114,7 @@ Public Class MainForm
              MsgBoxStyle.OkOnly Or _
              MsgBoxStyle.Critical)
             Application.Exit()
+            Exit Sub
         End If
         If Not Directory.Exists(ImfapHome & MovedFolder) Then
             MsgBox("IMFAP subfolder " & DoubleQuote & MovedFolder & DoubleQuote & _
@@ -120,6 +122,7 @@ Public Class MainForm
              MsgBoxStyle.OkOnly Or _
              MsgBoxStyle.Critical)
             Application.Exit()
+            Exit Sub
         End If
         If Not Directory.Exists(ImfapHome & ToAddFolder) Then
             MsgBox("IMFAP subfolder " & DoubleQuote & ToAddFolder & DoubleQuote & _
@@ -127,6 +130,7 @@ Public Class MainForm
              MsgBoxStyle.OkOnly Or _
              MsgBoxStyle.Critical)
             Application.Exit()
+            Exit Sub
         End If
         If Not Directory.Exists(ImfapHome & DeletedFolder) Then
             MsgBox("IMFAP subfolder " & DoubleQuote & DeletedFolder & DoubleQuote & _
@@ -134,6 +138,7 @@ Public Class MainForm
              MsgBoxStyle.OkOnly Or _
              MsgBoxStyle.Critical)
             Application.Exit()
+            Exit Sub
         End If
         ' Get the pickup folder and see if it exists.
         Dim regPickup As String = My.Computer.Registry.GetValue _
@@ -148,8 +153,10 @@ Public Class MainForm
                 MsgBox("A valid Pickup (resubmit) folder needs to be selected!", _
                  MsgBoxStyle.OkOnly Or _
                  MsgBoxStyle.Exclamation)
-                If BrowseForPickupFolder() = False _
-                 Then Application.Exit()
+                If BrowseForPickupFolder() = False Then
+                    Application.Exit()
+                    Exit Sub
+                End If
             Loop
         Else
             PickupFolder = regPickup
@@ -159,6 +166,7 @@ Public Class MainForm
              MsgBoxStyle.OkOnly Or _
              MsgBoxStyle.Critical)
             Application.Exit()
+            Exit Sub
         End If
         ' determine which Archive to display.
         If EmailCount(LimboFolder) = 0 Then

@@ -116,6 +116,15 @@ Public Class MainFormTests
                    Assert.Equal({"IMFAP subfolder ""Archive-Deleted"" does not exist!"}, Ui.Answer("OK", Sub() Manager = Open()))
                    Assert.True(Manager.IsDisposed)
                End Sub)
+        ' Load stops at the error, before the watcher is pointed at the missing Limbo folder.
+        Directory.Move(Path.Combine(Home, "Archive-Limbo"), Path.Combine(Home, "Archive-Deleted"))
+        Ui.Run(Sub()
+                   Dim Manager As MainForm = Nothing, Failures As New List(Of Exception)
+                   AddHandler Application.ThreadException, Sub(o, e) Failures.Add(e.Exception)
+                   Assert.Equal({"IMFAP subfolder ""Archive-Limbo"" does not exist!"}, Ui.Answer("OK", Sub() Manager = Open()))
+                   Assert.Empty(Failures)
+                   Assert.True(Manager.IsDisposed)
+               End Sub)
     End Sub
 
     <Fact>
