@@ -454,9 +454,9 @@ Public Class MainForm
         ButtonView.Enabled = IsNotEmpty
         ButtonDelete.Enabled = IsNotEmpty
         ButtonResubmit.Enabled = IsNotEmpty
-        ' Moving to ToAdd is offered only from Limbo, and from ToAdd itself, where the button may
-        ' be Add Now.
-        ButtonToAdd.Enabled = ((Archive = Limbo) Or (Archive = ToAdd)) And (IsNotEmpty)
+        ' Moving to ToAdd is offered only from Limbo. In ToAdd the button is offered only as Add Now,
+        ' because moving a mail onto itself would delete it.
+        ButtonToAdd.Enabled = ((Archive = Limbo) Or (Archive = ToAdd And AddNowFlag)) And (IsNotEmpty)
         DeleteToolStripMenuItem1.Enabled = ButtonDelete.Enabled
         ResubmitToolStripMenuItem1.Enabled = ButtonResubmit.Enabled
         ToAddToolStripMenuItem1.Enabled = ButtonToAdd.Enabled

@@ -243,6 +243,9 @@ Public Class MainFormTests
                    Manager.ButtonToAdd.PerformClick()
                    Assert.False(File.Exists(A))
                    Assert.True(File.Exists(Path.Combine(Home, "Archive-ToAdd", "A.EML")))
+                   ' Without AddToFilteredList.bat, ToAdd offers no move of a mail onto itself.
+                   Manager.DUDArchive.SelectedItem = "ToAdd"
+                   Assert.False(Manager.ButtonToAdd.Enabled)
                    Manager.Close()
                End Sub)
     End Sub
