@@ -1098,7 +1098,8 @@ Public Class MainForm
     End Sub
 
     Private Sub ProcessToAdd()
-        Dim i As New ProcessStartInfo(AddNowBatch)
+        ' The batch is started from the install folder, where Load found it.
+        Dim i As New ProcessStartInfo(ImfapHome & AddNowBatch)
         ' The Add Now path runs only in the ToAdd archive, and only when the batch file was found
         ' at startup. Everywhere else the selection is moved to ToAdd.
         If AddNowFlag AndAlso curArchive = ToAdd Then

@@ -253,9 +253,11 @@ Public Class MainFormTests
     <Fact>
     Public Sub AddNowRunsTheBatchInToAdd()
         Dim Batch As String = Path.Combine(Home, "AddToFilteredList.bat")
-        File.WriteAllText(Batch, "#!/bin/sh" & vbLf & "mv Archive-ToAdd/*.EML Archive-Deleted/" & vbLf)
+        File.WriteAllText(Batch, "#!/bin/sh" & vbLf & "cd """ & Home & """ && mv Archive-ToAdd/*.EML Archive-Deleted/" & vbLf)
         Process.Start("chmod", "+x """ & Batch & """").WaitForExit()
         Mail("Archive-ToAdd", "A.EML", "X-Sender: a@bad.example")
+        ' Started from another folder, the program still finds the batch in the install folder.
+        Environment.CurrentDirectory = Path.GetTempPath
         Ui.Run(Sub()
                    Dim Manager As MainForm = Open()
                    Assert.Equal("Move ToAdd", Manager.ButtonToAdd.Text)
