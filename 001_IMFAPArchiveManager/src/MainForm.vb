@@ -319,7 +319,9 @@ Public Class MainForm
             ' grid are scheduled for a reload after the current reload is finished.
             RefreshGridFlag = True
             ' A second failure while a reload is already pending ends the application. Otherwise
-            ' the pending reload runs on the form's next KeyDown or MouseMove.
+            ' the pending reload runs on the form's next KeyDown or MouseMove, and the timer and
+            ' watcher paused above run again meanwhile.
+            If strFlag Then GridUpdatesOn()
             Exit Sub
         End Try
         RefreshGridFlag = False
