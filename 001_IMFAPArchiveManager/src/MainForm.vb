@@ -288,14 +288,14 @@ Public Class MainForm
 
     Private Sub LoadTable(ByVal NoToggleGridUpdates As Boolean)
         ' Flag to temporarily stop and re-enable the file synch events.
-        Dim strFlag As Integer
+        Dim ToggleFlag As Boolean
         If (aTimer.Enabled Or FileSystemWatcher1.EnableRaisingEvents) And Not NoToggleGridUpdates Then
             ' The timer and watcher are paused and resumed here only if at least one of them was
             ' running and the caller did not pass True. When the caller has already turned them
             ' off (as Load does), they stay off for the caller to restore.
-            strFlag = True
+            ToggleFlag = True
         Else
-            strFlag = False
+            ToggleFlag = False
         End If
 
         ' Loop through all of the e-mail files in this folder
@@ -304,7 +304,7 @@ Public Class MainForm
         DeleteDetectFlag = False
         FirstFlag = True
         ' Turn off events until load is finished.
-        If strFlag Then GridUpdatesOff()
+        If ToggleFlag Then GridUpdatesOff()
         Try
             DataGridView1.Rows.Clear()
         Catch x As System.InvalidOperationException
@@ -321,7 +321,7 @@ Public Class MainForm
             ' A second failure while a reload is already pending ends the application. Otherwise
             ' the pending reload runs on the form's next KeyDown or MouseMove, and the timer and
             ' watcher paused above run again meanwhile.
-            If strFlag Then GridUpdatesOn()
+            If ToggleFlag Then GridUpdatesOn()
             Exit Sub
         End Try
         RefreshGridFlag = False
@@ -368,7 +368,7 @@ Public Class MainForm
             ' so the first visible column is used.
             DataGridView1.CurrentCell = DataGridView1.Item(1, 0)
         End If
-        If strFlag Then
+        If ToggleFlag Then
             ' Turn the events back on.
             GridUpdatesOn()
         End If
@@ -620,11 +620,11 @@ Public Class MainForm
     Private Sub ProcessEmail2(ByVal EmlFileName As String)
         ' Load the detailed data from the Email into the form.
         Dim EmlFullName As String = curFolder & BackSlashChar & EmlFileName
-        Dim EmailHead As String, EmailHodb() As Byte, CodePage As Integer
-        EmailHodb = My.Computer.FileSystem.ReadAllBytes(EmlFullName)
+        Dim EmailHead As String, EmailBytes() As Byte, CodePage As Integer
+        EmailBytes = My.Computer.FileSystem.ReadAllBytes(EmlFullName)
         ' Encoding.Default is the system ANSI code page. NUL characters become spaces because a
         ' text box ends its text at the first NUL.
-        EmailHead = Replace(System.Text.Encoding.Default.GetString(EmailHodb), vbNullChar, SpaceChar)
+        EmailHead = Replace(System.Text.Encoding.Default.GetString(EmailBytes), vbNullChar, SpaceChar)
         Call FixLineTerminators(EmailHead)
         RawEmail.Text = EmailHead
         ' Remove Postfix for exactly all characters after the original arrival time,
@@ -676,7 +676,7 @@ Public Class MainForm
                 If System.Text.Encoding.GetEncoding(tmpstr).WindowsCodePage _
                  <> System.Text.Encoding.Default.WindowsCodePage Then
                     EmailHead = Replace(System.Text.Encoding.GetEncoding _
-                     (CodePage).GetString(EmailHodb), vbNullChar, SpaceChar)
+                     (CodePage).GetString(EmailBytes), vbNullChar, SpaceChar)
                     Call FixLineTerminators(EmailHead)
                     RawEmail.Text = EmailHead
                     i = InStr(EmailHead, OrigArrivTime, CompareMethod.Text)
@@ -777,7 +777,7 @@ Public Class MainForm
     Private Function GetAddress(ByVal AddressIn) As String
         ' Check the address.
         Dim strPart As String, strOut As String = Trim(AddressIn), i As Integer, j As Integer
-        Dim Reject As Boolean, tmp2 As Object, b As Integer
+        Dim Reject As Boolean, strParts As Object, b As Integer
         If strOut = "" Then Return strOut
         ' Get Rid of Normal trash.
         For i = 1 To Len("""<>(){}")
@@ -790,13 +790,13 @@ Public Class MainForm
         ' dropped by the @ test.
         AddressIn = Replace(Trim(strOut), SpaceChar, CommaChar)
         AddressIn = LCase(AddressIn)
-        tmp2 = Split(AddressIn, CommaChar)
+        strParts = Split(AddressIn, CommaChar)
         strOut = ""
-        For i = 0 To UBound(tmp2)
-            strPart = tmp2(i)
+        For i = 0 To UBound(strParts)
+            strPart = strParts(i)
             Reject = False
             For j = 0 To i - 1
-                If tmp2(j) = strPart Then
+                If strParts(j) = strPart Then
                     Reject = True
                     Exit For
                 End If
@@ -998,29 +998,29 @@ Public Class MainForm
     End Sub
 
     Private Sub DeleteGrid()
-        Dim strWarning As MsgBoxResult, Ending As String = "is"
+        Dim Answer As MsgBoxResult, Ending As String = "is"
         ' Ending turns "th" into "this" or "these". DefaultButton2 makes No the default answer.
         If ConfirmAllDeletionsToolStripMenuItem.CheckState = CheckState.Checked Then
             If DataGridView1.SelectedRows.Count > 1 Then Ending = "ese"
-            Dim strSugestion As String
+            Dim strSuggestion As String
             Select Case curArchive
                 Case Limbo
-                    strSugestion = "move th" & Ending & " to the ToAdd Archive"
+                    strSuggestion = "move th" & Ending & " to the ToAdd Archive"
                 Case ToAdd
-                    strSugestion = "add th" & Ending & " to the Filtered Lists"
+                    strSuggestion = "add th" & Ending & " to the Filtered Lists"
                 Case Else
-                    strSugestion = ""
+                    strSuggestion = ""
             End Select
-            If strSugestion <> "" Then strSugestion = "Usually you would " & _
-             strSugestion & "!" & RepeatString(vbCrLf, 2)
-            strWarning = MsgBox(strSugestion & "Are you sure you want to delete th" & _
+            If strSuggestion <> "" Then strSuggestion = "Usually you would " & _
+             strSuggestion & "!" & RepeatString(vbCrLf, 2)
+            Answer = MsgBox(strSuggestion & "Are you sure you want to delete th" & _
              Ending & "?", _
              MsgBoxStyle.Question Or _
              MsgBoxStyle.YesNo Or _
              MsgBoxStyle.Critical Or _
              MsgBoxStyle.DefaultButton2, _
              "Confirm " & curArchive & " Email Deletion")
-            If strWarning <> MsgBoxResult.Yes Then
+            If Answer <> MsgBoxResult.Yes Then
                 Exit Sub
             End If
         End If
@@ -1028,17 +1028,17 @@ Public Class MainForm
     End Sub
 
     Private Sub ResubmitGrid()
-        Dim strWarning As MsgBoxResult, Ending As String = "is"
+        Dim Answer As MsgBoxResult, Ending As String = "is"
         If ConfirmAllResubmitsToolStripMenuItem.CheckState = CheckState.Checked Then
             If DataGridView1.SelectedRows.Count > 1 Then Ending = "ese"
-            strWarning = MsgBox("Are you sure you want to resubmit th" & _
+            Answer = MsgBox("Are you sure you want to resubmit th" & _
              Ending & "?", _
              MsgBoxStyle.Question Or _
              MsgBoxStyle.YesNo Or _
              MsgBoxStyle.Critical Or _
              MsgBoxStyle.DefaultButton2, _
              "Confirm " & curArchive & " Email Resubmission")
-            If strWarning <> MsgBoxResult.Yes Then
+            If Answer <> MsgBoxResult.Yes Then
                 Exit Sub
             End If
         End If
@@ -1101,12 +1101,12 @@ Public Class MainForm
 
     Private Sub ProcessToAdd()
         ' The batch is started from the install folder, where Load found it.
-        Dim i As New ProcessStartInfo(ImfapHome & AddNowBatch)
+        Dim BatchInfo As New ProcessStartInfo(ImfapHome & AddNowBatch)
         ' The Add Now path runs only in the ToAdd archive, and only when the batch file was found
         ' at startup. Everywhere else the selection is moved to ToAdd.
         If AddNowFlag AndAlso curArchive = ToAdd Then
-            i.UseShellExecute = True
-            Dim p As Process = Process.Start(i)
+            BatchInfo.UseShellExecute = True
+            Dim p As Process = Process.Start(BatchInfo)
             p.WaitForExit()
             ' True keeps LoadTable from toggling the timer and watcher.
             LoadTable(True)
