@@ -534,7 +534,7 @@ Public Class MainForm
         End If
         gridRowItems(2) = tmpStr
         ' Check for Sender and Receiver header pickup.
-        iStart = InStr(EmailHead, Chr(10) & "From:", CompareMethod.Text)
+        iStart = InStr(EmailHead, vbLf & "From:", CompareMethod.Text)
         If iStart > 0 Then
             iStart = iStart + 6
             iEnd = InStr(iStart, EmailHead, vbCrLf)
@@ -713,7 +713,7 @@ Public Class MainForm
         ToolTip1.SetToolTip(TextReceiver, MaxToolTip(TextReceiver.Text))
 
         ' Check for Subject.
-        i = InStr(EmailHead, Chr(10) & "Subject:", CompareMethod.Text)
+        i = InStr(EmailHead, vbLf & "Subject:", CompareMethod.Text)
         If i > 0 Then
             ' +9 skips the LF and "Subject:". Folded lines are appended.
             i = i + 9
@@ -818,7 +818,7 @@ Public Class MainForm
                 End If
             End If
         Next i
-        If Strings.Left(strOut, 1) = "," Then strOut = Strings.Mid(strOut, 2)
+        If Strings.Left(strOut, 1) = CommaChar Then strOut = Strings.Mid(strOut, 2)
         Return strOut
     End Function
 
@@ -1068,10 +1068,9 @@ Public Class MainForm
                                 File.Move(EmlFileFull, PickupFolder & BackSlashChar & _
                                  EmailFile)
                             Case 3 ' Add Selected to ToAdd
-                                ' This is the same folder as ToAddFolder. An existing file of the
-                                ' same name there is replaced.
+                                ' An existing file of the same name there is replaced.
                                 Dim strFile As String = ImfapHome & _
-                                 "Archive-ToAdd" & BackSlashChar & EmailFile
+                                 ToAddFolder & BackSlashChar & EmailFile
                                 If File.Exists(strFile) Then File.Delete(strFile)
                                 File.Move(EmlFileFull, strFile)
                         End Select
