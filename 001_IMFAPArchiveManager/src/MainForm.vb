@@ -1159,7 +1159,7 @@ Public Class MainForm
             If e.ColumnIndex = DataGridView1.Columns("colSender").Index OrElse _
              e.ColumnIndex = DataGridView1.Columns("colFrom").Index Then
                 ' The full Sender and From values are shown as cell tooltips.
-                DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = CStr(e.Value)
+                DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText = e.Value
             End If
         End If
     End Sub

@@ -157,11 +157,11 @@ Public Class MainForm
 
         Dim DirectoryIn As Object = DirIn
 
-        If Strings.Left(CStr(DirectoryIn), 1) = DoubleQuote Then
+        If Strings.Left(DirectoryIn, 1) = DoubleQuote Then
             'Remove Double Quotes and the end of the ENV string.
             DirectoryIn = Mid(DirectoryIn, 2)
         End If
-        If Strings.Right(CStr(DirectoryIn), 1) = DoubleQuote Then
+        If Strings.Right(DirectoryIn, 1) = DoubleQuote Then
             'Remove Double Quotes and the end of the ENV string.
             DirectoryIn = Mid(DirectoryIn, 1, Len(DirectoryIn) - 1)
         End If
@@ -174,7 +174,7 @@ Public Class MainForm
             DirectoryIn = DirectoryIn & "\"
         End If
 
-        Call CheckDirExists(CStr(strDesc), CStr(DirectoryIn))
+        Call CheckDirExists(strDesc, DirectoryIn)
 
         FormatDir = DirectoryIn
 
@@ -182,11 +182,10 @@ Public Class MainForm
 
     Public Function FormatDir2(ByVal DirIn As Object) As Object
 
-        Dim DirectoryIn As Object = DirIn
-        If Strings.Right(CStr(DirectoryIn), 1) = "\" Then
-            FormatDir2 = Strings.Left(DirectoryIn, Len(DirectoryIn) - 1)
+        If Strings.Right(DirIn, 1) = "\" Then
+            FormatDir2 = Strings.Left(DirIn, Len(DirIn) - 1)
         Else
-            FormatDir2 = DirectoryIn
+            FormatDir2 = DirIn
         End If
 
 
@@ -194,9 +193,7 @@ Public Class MainForm
 
     Public Sub ErrorExit(ByVal ErrorMessage As String, ByVal Buttons As MsgBoxStyle, ByVal ExitCode As Integer)
 
-        Dim MsgResult As MsgBoxResult
-
-        MsgResult = MsgBox(ErrorMessage, Buttons, IMFAPname)
+        MsgBox(ErrorMessage, Buttons, IMFAPname)
         ' A negative ExitCode only shows the message and keeps the program running.
         If ExitCode >= 0 Then
             ' Closing after an error sends IMFAP no command.
